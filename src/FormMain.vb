@@ -99,7 +99,6 @@ Public Class FormMain
 
         ResStr = Evaluation(Eq)
         If Not ErrorFlag Then
-            Val = CDbl(ResStr)                                              '' 数字の文字列を実数に変換
             LabelError.BackColor = Color.White
             LabelError.ForeColor = Color.Black
             ' Suspend was set by Clear during the evaluation, and the answer box keeps its
@@ -113,6 +112,7 @@ Public Class FormMain
             End If
             If ResStr <> "" Then
                 Try
+                    Val = CDbl(ResStr)                                      '' 数字の文字列を実数に変換
                     ' Combo index k from 1 to 10 rounds to k-1 decimals half up with Round mode 2,
                     ' matching RoundStyle(k).RoundSize. Index 0 keeps the evaluator's text. Index
                     ' 2 turns 1.25 into 1.3.

@@ -158,6 +158,20 @@ Public Class FormMainTests
         Assert.Equal("sin", Entry)
     End Sub
 
+    <Fact>
+    Public Sub ClearDuringEvaluationInterruptsIt()
+        Calc("1+1")
+        Entry = "2*3"
+        Form.BeginInvoke(New MethodInvoker(Sub() Press("ButtonClear")))
+        Press("ButtonEqual")
+        Assert.Equal("2", Answer)
+        Assert.Equal("?", ErrorLabel.Text)
+        Assert.Equal(Color.White, ErrorLabel.BackColor)
+        Assert.Equal(Color.Black, ErrorLabel.ForeColor)
+        Press("Button5")
+        Assert.Equal("5", Entry)
+    End Sub
+
     ' ^ binds right to left, then * and /, then \, then mod, then + and -; a sign after an operator
     ' starts the next number.
     <Theory>

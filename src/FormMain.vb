@@ -554,7 +554,7 @@ Public Class FormMain
                 ' 'm' is outside the letter ranges above, so the mod operator is skipped instead
                 ' of being read as a function name.
                 Case "m"
-                    Name = Str.Substring(Pos - 1, 3)
+                    Name = Mid(Str, Pos, 3)
                     If Name = "mod" Then
                         Pos += 2
                         Name = ""
@@ -900,7 +900,7 @@ Public Class FormMain
                 ' Reads three characters, and anything other than 'mod' is an error. mod unwinds
                 ' ^, *, /, \ and earlier mod, but not + or -.
                 Case "m"                                    '' 剰余演算の場合 mod
-                    letter = letter + s0.Substring(index, 2)
+                    letter = letter + Mid(s0, index + 1, 2)
                     If letter = "mod" Then
                         If px <> "" Then
                             Queue.Enqueue(CDbl(px))
@@ -1083,7 +1083,7 @@ Public Class FormMain
                 ' px is rewritten as plain number text: '1.5e3' gives 1500 and '2e-3' gives 0.002.
                 Case "E", "e"                           '   小数点を表す e を仮定する
                     If px <> "" Then                        '  数値の時
-                        letter = s0.Substring(index, 1)     ''  10　eの後の符号と数字があるとき
+                        letter = Mid(s0, index + 1, 1)      ''  10　eの後の符号と数字があるとき
                         index += 1
                         temp = letter
                         Do While (index < len)
@@ -1096,9 +1096,9 @@ Public Class FormMain
                                     If letter = "^" Or letter = "/" Or letter = "*" Or letter = "\" Or letter = "+" Or letter = "-" Then
                                         index -= 1
                                     Else
-                                        letter = s0.Substring(index - 1, 3)     '' 終わる文字が演算子だった場合
+                                        letter = Mid(s0, index, 3)     '' 終わる文字が演算子だった場合
                                         If letter <> "mod" Then
-                                            letter = letter.Substring(0, 2)
+                                            letter = Microsoft.VisualBasic.Left(letter, 2)
                                             ErrorFlag = True
                                             ErrorMsg = px + "E" + temp + letter + "?"
                                             Return ""                            '' スタック　キュー　表示用変数の初期化

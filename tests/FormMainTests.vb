@@ -121,6 +121,7 @@ Public Class FormMainTests
     <InlineData("(1+2", "( )?")>
     <InlineData("foo(1)", "foo?")>
     <InlineData("2sin(1)", "2sin")>
+    <InlineData("7mo", "7mo?")>
     Public Sub ErrorsShowARedLabelAndLockTheKeysUntilClear(ByVal formula As String, ByVal message As String)
         Assert.Equal(message, Calc(formula))
         Assert.Equal("E", ErrorLabel.Text)
@@ -189,6 +190,8 @@ Public Class FormMainTests
     <InlineData("2e3mod7", "5")>
     <InlineData("e3", "e3?")>
     <InlineData("2e3.5+1", "2E3.5?")>
+    <InlineData("1e5π", "1E5π?")>
+    <InlineData("2e", "2e?")>
     Public Sub ExponentNotation(ByVal formula As String, ByVal expected As String)
         Assert.Equal(expected, Calc(formula))
     End Sub

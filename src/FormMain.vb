@@ -261,8 +261,8 @@ Public Class FormMain
         Stc.Push(forStack)
     End Sub
     ''' <summary>
-    ''' Rebuilds the saved string with str in place of the saved piece. String.Replace acts on every
-    ''' occurrence, not just the first.
+    ''' Rebuilds the saved string with str in place of the saved piece. Only the first occurrence is
+    ''' replaced, the one CheckFunction found, so 'sin(1)' inside 'asin(1)' later on stays.
     ''' </summary>
     Private Function Pop(ByVal str As String, ByRef Stc As Stack(Of StackForm)) As String
         Dim temp As String
@@ -271,26 +271,27 @@ Public Class FormMain
             forStack.Block = forStack.Block.Replace("X", str)
             temp = forStack.Args
             temp = temp.Replace(temp, forStack.Block)
-            forStack.Eq = forStack.Eq.Replace(forStack.Args, temp)
-            ' A negative value pasted after a sign leaves two signs: '2-(0-3)' becomes '2--3', and
-            ' this line turns it into '2+3'.
-            forStack.Eq = forStack.Eq.Replace("--", "+")
-            forStack.Eq = forStack.Eq.Replace("+-", "-")
+            forStack.Eq = Replace(forStack.Eq, forStack.Args, temp, 1, 1)
+            ' A negative value pasted after a sign that starts a number leaves two signs: '-(0-3)'
+            ' becomes '--3', and this line turns it into '+3'. After a number the first sign is an
+            ' operator, so '2-(1-3)^2' keeps '2--2^2', which is 2-4.
+            forStack.Eq = Regex.Replace(forStack.Eq, "(?<![\d.πｅ])--", "+")
+            forStack.Eq = Regex.Replace(forStack.Eq, "(?<![\d.πｅ])\+-", "-")
         Else
             forStack.Block = forStack.Block.Replace("X", str)
             temp = forStack.Args
-            temp = temp.Replace(temp, forStack.Block)
+            temp = forStack.Block
             ' The whole call text is replaced by its template in parentheses, so '2*hsec(0)'
             ' becomes '2*(2/(exp(X)+exp(-X)))'. The outer parentheses keep the template's
             ' operators from mixing with the ones around it.
-            forStack.Eq = forStack.Eq.Replace(forStack.fName, "(" + forStack.Ext + ")")
+            forStack.Eq = Replace(forStack.Eq, forStack.fName, "(" + forStack.Ext + ")", 1, 1)
             ' Every uppercase X in the whole string gets the argument value. The entry was
             ' lowercased in ButtonEqual_Click, so the only uppercase X are template placeholders.
             ' With X = 0 the example becomes '2*(2/(exp(0)+exp(-0)))'.
             forStack.Eq = forStack.Eq.Replace("X", temp)
             ' With X = -1, 'exp(-X)' gives 'exp(--1)', which becomes 'exp(+1)' here.
-            forStack.Eq = forStack.Eq.Replace("--", "+")
-            forStack.Eq = forStack.Eq.Replace("+-", "-")
+            forStack.Eq = Regex.Replace(forStack.Eq, "(?<![\d.πｅ])--", "+")
+            forStack.Eq = Regex.Replace(forStack.Eq, "(?<![\d.πｅ])\+-", "-")
         End If
         Return forStack.Eq
     End Function
@@ -359,7 +360,8 @@ Public Class FormMain
     End Function
     ''' <summary>
     ''' Reduces each comma-separated part of s0 to a number and returns the parts rejoined as 'a' or
-    ''' 'a,b' for EvalFunction. Split breaks on every comma in the text, whatever its nesting depth.
+    ''' 'a,b' for EvalFunction. Only a comma outside inner parentheses splits, so the comma of an
+    ''' inner call such as 'atan2(1,1)' stays in its part.
     ''' </summary>
     Private Function CalcArgument(ByVal s0 As String, Optional ByVal Num As Integer = 2) As String
         Dim func As FunctionType
@@ -369,7 +371,8 @@ Public Class FormMain
         Dim sarray As String()
         Application.DoEvents()      '''''''''  2012.05.31 処理の中断用 ボタンの操作を他の処理より優先する
         arg = DelParenthesis(s0)
-        sarray = arg.Split(CChar(","))
+        ' The text after a splitting comma closes no parenthesis that it did not open.
+        sarray = Regex.Split(arg, ",(?=(?:[^()]|\((?<d>)|\)(?<-d>))*$)")
         If sarray.Length = 0 Then
             ErrorMsg = "Num?"                                   '' 引数の数が足りない
             ErrorFlag = True
@@ -420,11 +423,14 @@ Public Class FormMain
                     Exit Do
                 Else
                     r0 = DelSpace(func.ExtEq)                '' 2009.05.11   2012.06.02
-                    ' Template X are uppercase and the argument text is lowercase, so only
-                    ' placeholders are replaced.
-                    arg = r0.Replace("X", func.Args)
-                    arg = arg.Replace("--", "+")
-                    sarray(i) = arg.Replace("+-", "-")
+                    ' The call is replaced by its template in parentheses, and X by the argument
+                    ' text in parentheses, so '2*hsec(1+1)' gives
+                    ' '2*(2/(exp((1+1))+exp(-(1+1))))'. Template X are uppercase and the argument
+                    ' text is lowercase, so only placeholders are replaced.
+                    r0 = r0.Replace("X", "(" + func.Args + ")")
+                    arg = Replace(arg, func.Name + "(" + func.Args + ")", "(" + r0 + ")", 1, 1)
+                    arg = Regex.Replace(arg, "(?<![\d.πｅ])--", "+")
+                    sarray(i) = Regex.Replace(arg, "(?<![\d.πｅ])\+-", "-")
                 End If
             Loop
         Next
@@ -531,10 +537,11 @@ Public Class FormMain
                             Case "("   ''2008.10.15 ３行の論理和を追加
                                 If sflag >= 0 Then
                                     ss = Str.Substring(sflag, 1)
-                                    ' A name must follow '(', '-' or an operator, so '2sin(1)'
-                                    ' fails with ErrorMsg '2sin'. CheckOperater turns a lone '-'
-                                    ' into "", so '-' is tested separately.
-                                    If ss = "(" Or ss = "-" Or CheckOperater(ss) <> "" Then
+                                    ' A name must follow '(', '-', '\', mod or an operator, so
+                                    ' '2sin(1)' fails with ErrorMsg '2sin'. CheckOperater turns a
+                                    ' lone '-' into "" and has no '\', and sees one character, so
+                                    ' these are tested separately.
+                                    If ss = "(" Or ss = "-" Or ss = "\" Or CheckOperater(ss) <> "" Or Str.Substring(0, sflag + 1).EndsWith("mod") Then
                                         Return Name + "," + (Pos - 1).ToString()
                                     Else
                                         ErrorFlag = True
@@ -1843,7 +1850,9 @@ Public Class FormMain
             HelpFlag = False
         End If
         If ErrorFlag Then Exit Sub
-        ' '+' does not check EqualFlag, so after = it appends to the formula still in the entry.
+        ' After = '+' appends to the formula still in the entry instead of clearing it, and the
+        ' keys after it continue that formula.
+        EqualFlag = False
         EntryTextBox.Text += "+" '' 2008.10.09
     End Sub
     Private Sub ButtonPie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPie.Click

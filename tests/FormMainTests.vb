@@ -94,6 +94,7 @@ Public Class FormMainTests
     <InlineData("2π", "6.28318530717958")>
     <InlineData("1.5e3", "1500")>
     <InlineData("hsec(1.5)", "0.42509603494228")>
+    <InlineData("sin(0.5)+asin(0.5)", "1.0030243142025")>
     Public Sub EqualEvaluatesTheEntry(ByVal formula As String, ByVal expected As String)
         Assert.Equal(expected, Calc(formula))
         Assert.Equal("?", ErrorLabel.Text)
@@ -122,6 +123,7 @@ Public Class FormMainTests
     <InlineData("foo(1)", "foo?")>
     <InlineData("2sin(1)", "2sin")>
     <InlineData("7mo", "7mo?")>
+    <InlineData("hsec()", "exp()?")>
     Public Sub ErrorsShowARedLabelAndLockTheKeysUntilClear(ByVal formula As String, ByVal message As String)
         Assert.Equal(message, Calc(formula))
         Assert.Equal("E", ErrorLabel.Text)
@@ -174,13 +176,16 @@ Public Class FormMainTests
     End Sub
 
     ' ^ binds right to left, then * and /, then \, then mod, then + and -; a sign after an operator
-    ' starts the next number.
+    ' starts the next number, also when it is a group's value; a function may follow any operator.
     <Theory>
     <InlineData("7mod4*2", "7")>
     <InlineData("8/2\3", "1")>
     <InlineData("2--3", "5")>
     <InlineData("-2^2", "4")>
     <InlineData("10-4-3", "3")>
+    <InlineData("2-(1-3)^2", "-2")>
+    <InlineData("7modsin(1)", "0.26823212153682")>
+    <InlineData("7\sin(1)", "7")>
     Public Sub OperatorPrecedence(ByVal formula As String, ByVal expected As String)
         Assert.Equal(expected, Calc(formula))
     End Sub
@@ -212,6 +217,8 @@ Public Class FormMainTests
     <InlineData("4/hsec(0)", "4")>
     <InlineData("hsin(-1)", "-1.1752011936438")>
     <InlineData("sin(cos(0))", "0.84147098480789")>
+    <InlineData("sin(-hsin(1+1))", "0.46644521821794")>
+    <InlineData("arccotan(2)+harccotan(2)", "3.22725118892305")>
     Public Sub ExtendedFunctionTemplates(ByVal formula As String, ByVal expected As String)
         Assert.Equal(expected, Calc(formula))
     End Sub
@@ -220,6 +227,7 @@ Public Class FormMainTests
     <InlineData("sin(1,2)", "1,2?")>
     <InlineData("atan2(1)", "1?")>
     <InlineData("round(2.5)", "3")>
+    <InlineData("round(atan2(1,round(2,1)),3)", "0.464")>
     Public Sub ArgumentCount(ByVal formula As String, ByVal expected As String)
         Assert.Equal(expected, Calc(formula))
     End Sub

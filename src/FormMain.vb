@@ -537,11 +537,11 @@ Public Class FormMain
                             Case "("   ''2008.10.15 ３行の論理和を追加
                                 If sflag >= 0 Then
                                     ss = Str.Substring(sflag, 1)
-                                    ' A name must follow '(', '-', '\', mod or an operator, so
-                                    ' '2sin(1)' fails with ErrorMsg '2sin'. CheckOperater turns a
-                                    ' lone '-' into "" and has no '\', and sees one character, so
-                                    ' these are tested separately.
-                                    If ss = "(" Or ss = "-" Or ss = "\" Or CheckOperater(ss) <> "" Or Str.Substring(0, sflag + 1).EndsWith("mod") Then
+                                    ' A name must follow '(', '-', an operator or mod, so '2sin(1)'
+                                    ' fails with ErrorMsg '2sin'. CheckOperater turns a lone '-'
+                                    ' into "" and sees only the 'd' of mod, so these are tested
+                                    ' separately.
+                                    If ss = "(" Or ss = "-" Or CheckOperater(ss) <> "" Or Str.Substring(0, sflag + 1).EndsWith("mod") Then
                                         Return Name + "," + (Pos - 1).ToString()
                                     Else
                                         ErrorFlag = True
@@ -745,8 +745,8 @@ Public Class FormMain
         Return s
     End Function
     ''' <summary>
-    ''' Returns the first operator found in the order ^ / * + - mod ',' after dropping one leading
-    ''' '-'. This is a search order, not a precedence. The backslash is not in the list.
+    ''' Returns the first operator found in the order ^ / * + - \ mod ',' after dropping one leading
+    ''' '-'. This is a search order, not a precedence.
     ''' </summary>
     Private Function CheckOperater(ByVal ss As String) As String
         ' 符号を返す
@@ -761,6 +761,8 @@ Public Class FormMain
             Return "+"
         ElseIf ss.IndexOf("-") >= 0 Then
             Return "-"
+        ElseIf ss.IndexOf("\") >= 0 Then
+            Return "\"
         ElseIf ss.IndexOf("mod") >= 0 Then
             Return "mod"
         ElseIf ss.IndexOf(",") >= 0 Then

@@ -1,5 +1,4 @@
 Public Class FormMain
-    Private Sign As Integer
     Private Sub FormMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Ans As Integer
         '' バージョンNoの確認
@@ -50,10 +49,9 @@ Public Class FormMain
     ''' = button.
     ''' </summary>
     Private Sub ButtonEqual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEqual.Click
-        Dim Val, Val2 As Double
+        Dim Val As Double
         Dim ResStr, temp As String
         Dim i, len, flag As Integer
-        Dim flag2 As Boolean
         ' After an error, = does nothing until Clear resets ErrorFlag.
         If ErrorFlag Then Exit Sub
         ' Lowercasing makes function names match the lowercase tables and keeps uppercase X, the
@@ -298,7 +296,6 @@ Public Class FormMain
     Private Function CalcFunction(ByVal s0 As String) As String
         Dim s1, s2, s3 As String
         Dim func As FunctionType
-        Dim Stack As New Stack(Of StackForm)
         Application.DoEvents()          '''''''''  2012.05.31 処理の中断用 ボタンの操作を他の処理より優先する
         s1 = s0
         s2 = DelParenthesis(s1)
@@ -323,9 +320,8 @@ Public Class FormMain
     ''' group. The first branch then returns the ReversePolish result on the first pass.
     ''' </summary>
     Private Function CalcEquation(ByVal s0 As String) As String
-        Dim eq, s1, s2 As String
+        Dim s1, s2 As String
         Dim func As FunctionType
-        Dim Stack As New Stack(Of StackForm)
         Application.DoEvents()          '''''''''  2012.05.31 処理の中断用 ボタンの操作を他の処理より優先する
 
         Do
@@ -351,7 +347,6 @@ Public Class FormMain
                     End If
                 End If
             Else
-                eq = DelSpace(UseFunction.ExtEq)
                 s1 = s1.Replace("X", UseFunction.Args)
                 s1 = s1.Replace("--", "+")
                 s1 = s1.Replace("+-", "-")
@@ -366,7 +361,7 @@ Public Class FormMain
     Private Function CalcArgument(ByVal s0 As String, Optional ByVal Num As Integer = 2) As String
         Dim func As FunctionType
         Dim Stack As New Stack(Of StackForm)
-        Dim len, i As Integer
+        Dim i As Integer
         Dim arg, r0, r1 As String
         Dim sarray As String()
         Application.DoEvents()      '''''''''  2012.05.31 処理の中断用 ボタンの操作を他の処理より優先する
@@ -575,13 +570,11 @@ Public Class FormMain
     End Function
     ''' <summary>
     ''' Returns True only when the two names are identical. A match at index 0 must also have equal
-    ''' length, and a match further in leaves the Boolean default False. So atan never matches
-    ''' atan2, and the order of the table searches only matters for a name present in both tables.
+    ''' length, and a match further in returns False. So atan never matches atan2, and the order of
+    ''' the table searches only matters for a name present in both tables.
     ''' </summary>
     Private Function CheckFunctionName(ByVal Name1 As String, ByVal Name2 As String) As Boolean
         Dim i As Integer
-        Dim s As Char
-        Dim flag As Boolean
         i = Name2.IndexOf(Name1)
         If i = 0 Then
             If Name1.Length = Name2.Length Then
@@ -590,8 +583,7 @@ Public Class FormMain
                 Return False
             End If
         ElseIf i > 0 Then
-            s = CChar(Name2.Substring(i - 1, 1))
-            Exit Function
+            Return False
         Else
             Return False                                            ''  Name2を見つけられなかった
         End If
@@ -604,10 +596,9 @@ Public Class FormMain
     ''' </summary>
     Private Function GetArgument(ByVal Pos As Integer, ByVal s0 As String, Optional ByVal flag As Boolean = False) As String
         ' 引数をひとつ取り出す
-        Dim letter, s, temp As String
+        Dim letter, s As String
         Dim Args As String
         Dim i As Integer
-        Dim flag2 As Boolean
         Args = ""                                                                '' 引数として返す文字列
         s = ""
         i = 0
@@ -784,17 +775,13 @@ Public Class FormMain
         Dim Queue As New Queue
         Dim Stck As New Stack(Of String)
         Dim Resu As New Stack(Of Double)
-        Dim index, len, count, count0, backets, state As Integer
-        Dim flag As Boolean
-        Dim Eq, EE, Op, Re As Double
-        Dim st As Stack(Of String)
-        Dim noMinus, noPlus As Boolean
+        Dim index, len, count, backets As Integer
+        Dim Eq, Op, Re As Double
         '' スタック逆ポーランド変換用
         '' スタック計算用
         Application.DoEvents()
         index = 0
         px = ""
-        flag = True
         len = s0.Length
         While index < len
             letter = s0.Substring(index, 1)     '' 文字列を1文字づつ取り出す
@@ -1602,11 +1589,10 @@ Public Class FormMain
     ''' so 'SIN(' finds no help. HelpFlag makes the next key clear the help text.
     ''' </summary>
     Private Sub LabelError_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelError.Click
-        Dim Ans, num, i As Integer
+        Dim i As Integer
         Dim Eq1 As String
         Eq1 = EntryTextBox.Text
         If Eq1 = "" Then Exit Sub
-        num = Eq1.Length
 
         i = Eq1.IndexOf("(")                                             '' 括弧の開始
 

@@ -93,9 +93,8 @@ Public Class FormMain
             Exit Sub
         End If
         ErrorFlag = False
-        Dim Eq As String = GivenEq
 
-        ResStr = Evaluation(Eq)
+        ResStr = Evaluation(GivenEq)
         If Not ErrorFlag Then
             LabelError.BackColor = Color.White
             LabelError.ForeColor = Color.Black
@@ -263,13 +262,10 @@ Public Class FormMain
     ''' replaced, the one CheckFunction found, so 'sin(1)' inside 'asin(1)' later on stays.
     ''' </summary>
     Private Function Pop(ByVal str As String, ByRef Stc As Stack(Of StackForm)) As String
-        Dim temp As String
         Dim forStack As StackForm = Stc.Pop
         If forStack.fName = "" Then
             forStack.Block = forStack.Block.Replace("X", str)
-            temp = forStack.Args
-            temp = temp.Replace(temp, forStack.Block)
-            forStack.Eq = Replace(forStack.Eq, forStack.Args, temp, 1, 1)
+            forStack.Eq = Replace(forStack.Eq, forStack.Args, forStack.Block, 1, 1)
             ' A negative value pasted after a sign that starts a number leaves two signs: '-(0-3)'
             ' becomes '--3', and this line turns it into '+3'. After a number the first sign is an
             ' operator, so '2-(1-3)^2' keeps '2--2^2', which is 2-4.
@@ -277,8 +273,6 @@ Public Class FormMain
             forStack.Eq = Regex.Replace(forStack.Eq, "(?<![\d.πｅ])\+-", "-")
         Else
             forStack.Block = forStack.Block.Replace("X", str)
-            temp = forStack.Args
-            temp = forStack.Block
             ' The whole call text is replaced by its template in parentheses, so '2*hsec(0)'
             ' becomes '2*(2/(exp(X)+exp(-X)))'. The outer parentheses keep the template's
             ' operators from mixing with the ones around it.
@@ -286,7 +280,7 @@ Public Class FormMain
             ' Every uppercase X in the whole string gets the argument value. The entry was
             ' lowercased in ButtonEqual_Click, so the only uppercase X are template placeholders.
             ' With X = 0 the example becomes '2*(2/(exp(0)+exp(-0)))'.
-            forStack.Eq = forStack.Eq.Replace("X", temp)
+            forStack.Eq = forStack.Eq.Replace("X", forStack.Block)
             ' With X = -1, 'exp(-X)' gives 'exp(--1)', which becomes 'exp(+1)' here.
             forStack.Eq = Regex.Replace(forStack.Eq, "(?<![\d.πｅ])--", "+")
             forStack.Eq = Regex.Replace(forStack.Eq, "(?<![\d.πｅ])\+-", "-")
@@ -294,11 +288,10 @@ Public Class FormMain
         Return forStack.Eq
     End Function
     Private Function CalcFunction(ByVal s0 As String) As String
-        Dim s1, s2, s3 As String
+        Dim s2, s3 As String
         Dim func As FunctionType
         Application.DoEvents()          '''''''''  2012.05.31 処理の中断用 ボタンの操作を他の処理より優先する
-        s1 = s0
-        s2 = DelParenthesis(s1)
+        s2 = DelParenthesis(s0)
         func = CheckFunction(s2, 0)
         If func.Args = "" Then
             ErrorFlag = True
@@ -456,7 +449,7 @@ Public Class FormMain
             Return tempfunc
         End If
         If temp <> "" Then                                                      '' 関数に間違いはないか
-            Str = temp.Split(CChar(","))
+            Str = temp.Split(","c)
             TempName = Str(0)
             If Str.Length = 2 Then
                 ' Str(1) is the index of the '(' after the name and is the starting point for
@@ -1242,7 +1235,6 @@ Public Class FormMain
         Dim i, args As Integer
         Dim flag As Integer
         Dim x1, x2, res As Double
-        Dim str As String
         Dim sarray As String()
         For i = 0 To Func.Length - 1
             If Func(i).Name = fName Then
@@ -1250,7 +1242,7 @@ Public Class FormMain
             End If
         Next
         Try
-            sarray = s0.Split(CChar(","))
+            sarray = s0.Split(","c)
             x1 = CDbl(sarray(0))
             If args = 2 Then
                 Try
@@ -1335,8 +1327,7 @@ Public Class FormMain
             ErrorMsg = s0 + "?"
             Return ""
         End Try
-        str = res.ToString()
-        Return str
+        Return res.ToString()
     End Function
     ''' <summary>
     ''' Works at Dig decimals: mode 0 returns Val unchanged, 1 floors, 2 rounds half up, 3 rounds
@@ -1346,7 +1337,7 @@ Public Class FormMain
     ''' </summary>
     Private Function Round(ByVal Val As Double, Optional ByVal Dig As Integer = 0, Optional ByVal Mode As Integer = 2) As Double
         Dim Ans, Val2, P As Double
-        P = Math.Pow(10.0, CDbl(Dig))
+        P = Math.Pow(10.0, Dig)
         Val2 = Val * P
         Select Case Mode
             Case 0
@@ -1358,7 +1349,7 @@ Public Class FormMain
             Case 3
                 Ans = Math.Ceiling(Val2) / P                '' 切り上げ
         End Select
-        Round = Ans.ToString()
+        Round = Ans
     End Function
     ''' <summary>
     ''' Fills Func indices 0 to 18. Lookups compare names exactly, so the order does not matter.

@@ -1,6 +1,6 @@
 Public Class FormMain
     Private Sub FormMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Ans As Integer
+        Dim i As Integer
         '' バージョンNoの確認
         Version = My.Application.Info.Version.ToString()
         MajorVersion = GetBefore(Version, "."c)                                     '' メジャーNo
@@ -19,16 +19,16 @@ Public Class FormMain
         Call SetTransFunction()
         Call SetRound()
         TransFunctionCombo.Items.Clear()
-        ' 20 entries, indices 0 to 19 as written in SetTransFunction; the combo order is the table
-        ' order.
-        For Ans = 0 To 19
-            TransFunctionCombo.Items.Add(TransFunc(Ans).Name)                '' 超越関数名
+        ' The combo order is the table order of SetTransFunction.
+        For i = 0 To TransFunc.Length - 1
+            TransFunctionCombo.Items.Add(TransFunc(i).Name)                  '' 超越関数名
         Next
         TransFunctionCombo.SelectedIndex = 0
         RoundCombo.Items.Clear()
-        ' 11 entries, indices 0 to 10 from SetRound; ButtonEqual_Click relies on this index order.
-        For Ans = 0 To 10
-            RoundCombo.Items.Add(RoundStyle(Ans).Name)
+        ' The combo order is the table order of SetRound; ButtonEqual_Click relies on this index
+        ' order.
+        For i = 0 To RoundStyle.Length - 1
+            RoundCombo.Items.Add(RoundStyle(i).Name)
         Next
         RoundCombo.SelectedIndex = 0
         EntryTextBox.Text = ""                                              '' 入力欄
@@ -437,7 +437,7 @@ Public Class FormMain
     Private Function CheckFunction(ByVal ss As String, Optional ByVal Pos As Integer = 0) As FunctionType
         Dim tempfunc As FunctionType
         Dim TempName, temp As String
-        Dim Args, i As Integer
+        Dim ArgsPos, i As Integer
         Dim Str As String()
         tempfunc.Name = ""                                                      '' 関数名 2008.10.13
         tempfunc.Args = ""                                                      '' 関数の引数の始まる位置
@@ -454,7 +454,7 @@ Public Class FormMain
             If Str.Length = 2 Then
                 ' Str(1) is the index of the '(' after the name and is the starting point for
                 ' GetArgument.
-                Args = CInt(Str(1))
+                ArgsPos = CInt(Str(1))
             Else        ' エラー 処理追加
                 ErrorFlag = True
                 ErrorMsg = ss + "?"
@@ -466,7 +466,7 @@ Public Class FormMain
             For i = 0 To TransFunc.Length - 1
                 If CheckFunctionName(TempName, TransFunc(i).Name) Then
                     tempfunc.Name = TransFunc(i).Name
-                    tempfunc.Args = GetArgument(Args, ss, False)                         '' 2008.10.12
+                    tempfunc.Args = GetArgument(ArgsPos, ss, False)                      '' 2008.10.12
                     tempfunc.ArgsNo = TransFunc(i).ArgsNo
                     tempfunc.ExtEq = DelSpace(TransFunc(i).ExtEq)                         '' 2008.10.12
                     tempfunc.Help = TransFunc(i).Help
@@ -477,7 +477,7 @@ Public Class FormMain
             For i = 0 To Func.Length - 1
                 If CheckFunctionName(TempName, Func(i).Name) Then
                     tempfunc.Name = Func(i).Name
-                    tempfunc.Args = GetArgument(Args, ss, False)                         '' 2008.10.12
+                    tempfunc.Args = GetArgument(ArgsPos, ss, False)                      '' 2008.10.12
                     tempfunc.ArgsNo = Func(i).ArgsNo
                     tempfunc.ExtEq = ""                         '' 2008.10.12
                     tempfunc.Help = Func(i).Help
@@ -1233,7 +1233,7 @@ Public Class FormMain
     ''' </summary>
     Private Function EvalFunction(ByVal s0 As String, ByVal fName As String) As String
         Dim i, args As Integer
-        Dim flag As Integer
+        Dim Dig As Integer
         Dim x1, x2, res As Double
         Dim sarray As String()
         For i = 0 To Func.Length - 1
@@ -1300,8 +1300,8 @@ Public Class FormMain
                 Case "round"
                     ' The digit count is floored first, so round(3.14159, 2.7) uses 2 digits and
                     ' gives 3.14.
-                    flag = CInt(Int(x2))
-                    res = Round(x1, flag, 2)
+                    Dig = CInt(Int(x2))
+                    res = Round(x1, Dig, 2)
                 Case "rad"
                     res = (x1 / 180.0) * CDbl(Pi)
                 Case "deg"
@@ -1438,7 +1438,7 @@ Public Class FormMain
     ''' Each ExtEq is a template built from basic functions and arithmetic, with uppercase X
     ''' standing for the argument, and its spaces are removed before use. It is expanded inside
     ''' parentheses with X replaced by the argument's value: hsec(0) becomes (2/(exp(0)+exp(-0))) =
-    ''' 1. Indices 0 to 19 must match the combo loop in FormMain_Load.
+    ''' 1. FormMain_Load lists the names in the combo in this order.
     ''' </summary>
     Private Sub SetTransFunction()
         ' 拡張関数 

@@ -186,11 +186,7 @@ Public Class FormMain
         s1 = s0
         Do
             '' 最も外側に括弧が一組
-            s2 = DelParenthesis(s1)
-            If s2 <> s1 Then
-                s0 = s0.Replace(s1, s2)
-                s1 = s2
-            End If
+            s1 = DelParenthesis(s1)
             s2 = ""
             '' s2の処理
             func = CheckFunction(s1, 0)
@@ -764,7 +760,7 @@ Public Class FormMain
     Private Function ReversePolish(ByVal s0 As String) As String
         '' 逆ポーランド記法にする
         Dim Q0, Q1, Number As Double
-        Dim letter, oper, temp, px, symbol, enu As String
+        Dim letter, oper, temp, px, symbol As String
         Dim Queue As New Queue
         Dim Stck As New Stack(Of String)
         Dim Resu As New Stack(Of Double)
@@ -1148,10 +1144,6 @@ Public Class FormMain
                 Exit While
             End Try
         End While
-        temp = ""
-        For Each enu In Queue
-            temp += enu + " : "
-        Next
         Resu.Clear()
         ' Evaluates the postfix queue; the loop ends when Dequeue throws on the empty queue.
         While True

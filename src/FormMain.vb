@@ -146,7 +146,6 @@ Public Class FormMain
                     LabelError.Text = "E"
                     LabelError.BackColor = Color.Red
                     LabelError.ForeColor = Color.White
-                    ErrorFlag = True
                 End Try
             End If
         Else    '' 式中にエラー
